@@ -106,6 +106,14 @@ Public Class PharmacyStore_CancelPendingRequisition
     End Function
 #End Region
 
+#Region " Outlet Lookup "
+    <WebMethod()>
+    Public Shared Function GetOutlets(ByVal prefixText As String) As String()()
+        Dim dtOutlets As DataTable = New PharmacyStoreBLL().GetOutlets(System.Web.HttpContext.Current.Session("HoCode"), prefixText)
+        Return dtOutlets.Rows.Cast(Of DataRow)().Select(Function(row) New String() {row("OUC_CODE"), row("OUC_DESC")}).ToArray()
+    End Function
+#End Region
+
 #Region "   Events "
     Protected Sub btnDummy_ServerClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnDummy.ServerClick
         FillRepeater()

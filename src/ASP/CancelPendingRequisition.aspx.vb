@@ -561,7 +561,7 @@ Namespace ASP
             ' The filters, the list, the hidden keys and the footer all sit in this panel, so one
             ' partial postback refreshes them together.
             panel.ContentTemplate = New CompiledTemplateBuilder(New BuildTemplateMethod(AddressOf Me.__BuildControl__control16))
-            CType(panel, IAttributeAccessor).SetAttribute("style", "width: 100%; height: 98%;")
+            If TypeOf panel Is IAttributeAccessor Then CType(panel, IAttributeAccessor).SetAttribute("style", "width: 100%; height: 98%;")
             panel.ID = "UpdatePanel1"
             Return panel
         End Function
