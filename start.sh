@@ -15,7 +15,7 @@ mkdir -p src/App_Data $run
 
 service postgresql start >/dev/null
 if ! runuser -u postgres -- psql -tAc "SELECT 1 FROM pg_database WHERE datname = 'pharmacystore'" | grep -q 1; then
-    runuser -u postgres -- psql -q -c "CREATE ROLE pharmacystore LOGIN PASSWORD 'pharmacystore'" || true
+    runuser -u postgres -- psql -q -c "CREATE ROLE pharmacystore LOGIN PASSWORD 'pharmacystore'" 2>/dev/null || true
     runuser -u postgres -- psql -q -c "CREATE DATABASE pharmacystore OWNER pharmacystore"
     PGPASSWORD=pharmacystore psql -q -h 127.0.0.1 -U pharmacystore pharmacystore -f db/schema.sql
 fi

@@ -75,6 +75,21 @@ Public Class CancelPendingRequisitionTests
         Return Regex.Replace(Regex.Replace(row, "<[^>]*>", " "), "\s+", " ").Trim()
     End Function
 
+    ''' <summary>
+    ''' The Req. No of each listed row.
+    ''' </summary>
+    Private Shared Function ListedNumbers(ByVal html As String) As String()
+        Return Rows(html).Select(Function(row) CellText(row).Split(" "c)(0)).ToArray()
+    End Function
+
+    ''' <summary>
+    ''' The dates the page opens with: From three days back, To today.
+    ''' </summary>
+    Private Shared Sub AssertOpeningDates(ByVal html As String)
+        Assert.Matches("id=""txtFrmDate""[^>]*value=""" & Day(-3) & """", html)
+        Assert.Matches("id=""txtToDate""[^>]*value=""" & Day(0) & """", html)
+    End Sub
+
     Private Function SrcSlNo(ByVal srNo As Integer) As String
         Return Sql("SELECT src_slno FROM requisitions WHERE src_mhcode = @h AND sr_no = " & srNo).ToString()
     End Function
@@ -89,8 +104,7 @@ Public Class CancelPendingRequisitionTests
 
         Dim html As String = SignIn()
         Assert.Contains("Cancel Pending Requisition", html)
-        Assert.Matches("id=""txtFrmDate""[^>]*value=""" & Day(-3) & """", html)
-        Assert.Matches("id=""txtToDate""[^>]*value=""" & Day(0) & """", html)
+        AssertOpeningDates(html)
     End Sub
 
     <Fact>
@@ -104,8 +118,7 @@ Public Class CancelPendingRequisitionTests
         Assert.Equal("902 " & Day(0) & " Test Hospital Ward Store Insulin HP", CellText(listed(1)))
         Assert.Contains("<div style='display:block;' class=""LGShadow Cancel"">", listed(1))
 
-        listed = Rows(PostBack(html, "SearchBtn", Day(-3), Day(0), Hospital & "B"))
-        Assert.Equal({"902"}, listed.Select(Function(row) CellText(row).Split(" "c)(0)))
+        Assert.Equal({"902"}, ListedNumbers(PostBack(html, "SearchBtn", Day(-3), Day(0), Hospital & "B")))
     End Sub
 
     <Fact>
@@ -117,8 +130,7 @@ Public Class CancelPendingRequisitionTests
 
         Dim reversed As String = PostBack(html, "SearchBtn", Day(0), Day(-1))
         Assert.Contains("ShowError('Warning','From date cannot be greater to date');", reversed)
-        Assert.Matches("id=""txtFrmDate""[^>]*value=""" & Day(-3) & """", reversed)
-        Assert.Matches("id=""txtToDate""[^>]*value=""" & Day(0) & """", reversed)
+        AssertOpeningDates(reversed)
     End Sub
 
     <Fact>
@@ -127,7 +139,7 @@ Public Class CancelPendingRequisitionTests
         Dim key As String = SrcSlNo(901)
         Dim request As String = "{""Listarr"":[[""" & key & """,""901"",""Not needed""]],""ArrLastIndex"":""901"",""ColNums"":""Not needed""}"
         Assert.Equal("{""d"":""T""}", CallPage("UpdateRequisition", request))
-        Assert.Equal({"902"}, Rows(PostBack(html, "btnDummy", Day(-3), Day(0))).Select(Function(row) CellText(row).Split(" "c)(0)))
+        Assert.Equal({"902"}, ListedNumbers(PostBack(html, "btnDummy", Day(-3), Day(0))))
         Assert.Equal(key & " 901 src_cancel Y|Not needed|U1", Sql("SELECT apc_after || '|' || apc_reason || '|' || us_code FROM app_log WHERE apc_mhcode = @h"))
 
         Assert.Equal("{""d"":""F""}", CallPage("UpdateRequisition", request))
