@@ -9,15 +9,22 @@ Namespace Cylaza.Mediware.CAS.SqlDataLayer
     ''' </summary>
     Public Class PharmacyStoreBLL
 
+        ''' <summary>
+        ''' A command whose values are bound to @p0, @p1, … in order; Nothing is bound as NULL.
+        ''' </summary>
+        Private Function NewCommand(ByVal sql As String, ByVal con As NpgsqlConnection, ByVal tran As NpgsqlTransaction, ByVal ParamArray values() As Object) As NpgsqlCommand
+            Dim cmd As New NpgsqlCommand(sql, con, tran)
+            For i As Integer = 0 To values.Length - 1
+                cmd.Parameters.AddWithValue("p" & i, If(values(i), DBNull.Value))
+            Next
+            Return cmd
+        End Function
+
         Private Function Query(ByVal sql As String, ByVal ParamArray values() As Object) As DataTable
             Using con As New NpgsqlConnection(New AppSettings().ConnectionString)
-                Dim cmd As New NpgsqlCommand(sql, con)
-                For i As Integer = 0 To values.Length - 1
-                    cmd.Parameters.AddWithValue("p" & i, If(values(i), DBNull.Value))
-                Next
                 Dim table As New DataTable
                 con.Open()
-                table.Load(cmd.ExecuteReader())
+                table.Load(NewCommand(sql, con, Nothing, values).ExecuteReader())
                 Return table
             End Using
         End Function
@@ -51,18 +58,12 @@ Namespace Cylaza.Mediware.CAS.SqlDataLayer
             Using con As New NpgsqlConnection(New AppSettings().ConnectionString)
                 con.Open()
                 Using tran As NpgsqlTransaction = con.BeginTransaction()
-                    Dim cmd As New NpgsqlCommand("UPDATE requisitions SET src_cancel = 'Y', src_remarks = @remarks " &
-                                                 "WHERE src_slno = @slno AND sr_no = @srno AND src_cancel IS NULL", con, tran)
-                    cmd.Parameters.AddWithValue("remarks", If(remarks, DBNull.Value))
-                    cmd.Parameters.AddWithValue("slno", CInt(srcSlNo))
-                    cmd.Parameters.AddWithValue("srno", CInt(srNo))
-                    If cmd.ExecuteNonQuery() = 0 Then Return False
-                    Dim log As New NpgsqlCommand("INSERT INTO app_log (apc_module, apc_type, apc_before, apc_action, apc_after, apc_reason, us_code, apc_mhcode) " &
-                                                 "VALUES (@p0, @p1, @p2, @p3, @p4, @p5, @p6, @p7)", con, tran)
-                    For Each value As String In {apclog.APC_MODULE, apclog.APC_TYPE, apclog.APC_BEFORE, apclog.APC_ACTION, apclog.APC_AFTER, apclog.APC_REASON, apclog.US_CODE, apclog.apc_mhcode}
-                        log.Parameters.AddWithValue("p" & log.Parameters.Count, If(value, DBNull.Value))
-                    Next
-                    log.ExecuteNonQuery()
+                    If NewCommand("UPDATE requisitions SET src_cancel = 'Y', src_remarks = @p0 " &
+                                  "WHERE src_slno = @p1 AND sr_no = @p2 AND src_cancel IS NULL", con, tran,
+                                  remarks, CInt(srcSlNo), CInt(srNo)).ExecuteNonQuery() = 0 Then Return False
+                    NewCommand("INSERT INTO app_log (apc_module, apc_type, apc_before, apc_action, apc_after, apc_reason, us_code, apc_mhcode) " &
+                               "VALUES (@p0, @p1, @p2, @p3, @p4, @p5, @p6, @p7)", con, tran,
+                               apclog.APC_MODULE, apclog.APC_TYPE, apclog.APC_BEFORE, apclog.APC_ACTION, apclog.APC_AFTER, apclog.APC_REASON, apclog.US_CODE, apclog.apc_mhcode).ExecuteNonQuery()
                     tran.Commit()
                     Return True
                 End Using
