@@ -81,6 +81,7 @@ Public Class PharmacyStore_CancelPendingRequisition
     Public Shared Function UpdateRequisition(ByVal Listarr()() As String, ByVal ArrLastIndex As String, ByVal ColNums As String) As String
         Dim _genFun As New GenFunction
         Dim _storeBLL As New PharmacyStoreBLL
+        _genFun.CheckSession()
         Try
             Dim apclog As New ApplogDto
             apclog.APC_MODULE = "MI"

@@ -134,10 +134,12 @@ Public Class CancelPendingRequisitionTests
     End Sub
 
     <Fact>
-    Public Sub UpdateRequisition_cancels_a_pending_row_once_and_logs_it()
-        Dim html As String = SignIn()
+    Public Sub UpdateRequisition_cancels_a_pending_row_once_for_a_signed_in_user_and_logs_it()
         Dim key As String = SrcSlNo(901)
         Dim request As String = "{""Listarr"":[[""" & key & """,""901"",""Not needed""]],""ArrLastIndex"":""901"",""ColNums"":""Not needed""}"
+        Assert.DoesNotContain("{""d"":", CallPage("UpdateRequisition", request))
+
+        Dim html As String = SignIn()
         Assert.Equal("{""d"":""T""}", CallPage("UpdateRequisition", request))
         Assert.Equal({"902"}, ListedNumbers(PostBack(html, "btnDummy", Day(-3), Day(0))))
         Assert.Equal(key & " 901 src_cancel Y|Not needed|U1", Sql("SELECT apc_after || '|' || apc_reason || '|' || us_code FROM app_log WHERE apc_mhcode = @h"))
